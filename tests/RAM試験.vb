@@ -64,7 +64,7 @@ Public Class RAM試験
 
     ''' <summary>A short .sav is padded with zeros, a long one cut, as Form1 fits it.</summary>
     <Theory>
-    <InlineData(&H1, &H2000, 5000)>
+    <InlineData(&H3, &H20000, 5000)>
     <InlineData(&H10, &H80, 100)>
     Public Sub 書込はsavをセーブメモリに書く(RAMコード As Byte, size As Integer, savLength As Integer)
         Dim savePath As String = 接続して情報取得(RAMコード, 乱数列(size))

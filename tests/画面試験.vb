@@ -30,10 +30,16 @@ Public MustInherit Class 画面試験
             書込中に閉じる = False
             F.BeginInvoke(New MethodInvoker(AddressOf F.Close))
         End If
+        ' A dialog that the test has no answer for, or the wrong one, is closed, so that the job goes on
+        ' and the test fails.
         For Each d As Form In Application.OpenForms
-            If d Is F OrElse 答え.Count = 0 OrElse Not d.Visible Then Continue For
+            If TypeOf d Is Form1 OrElse Not d.Visible Then Continue For
             見たダイアログ.Add(d.Text)
-            答え.Dequeue()(d)
+            Try
+                答え.Dequeue()(d)
+            Catch ex As Exception
+                d.Close()
+            End Try
             Exit For
         Next
     End Sub
