@@ -100,13 +100,13 @@ Module Module1
 
     End Sub
 
-    Public Sub WSポート書込(port As Byte, value As Byte)
+    Private Sub WSポート書込(port As Byte, value As Byte)
 
         カメレオンコマンド(&HD3, port, value)
 
     End Sub
 
-    Public Function WSポート読込(port As Byte) As Byte
+    Private Function WSポート読込(port As Byte) As Byte
 
         Dim ss(0) As Byte
 
@@ -133,7 +133,7 @@ Module Module1
     End Function
 
     ''' <summary>Reads length bytes at the cartridge address adr into buf(offset) on.</summary>
-    Public Sub WSメモリ読込(adr As Integer, buf() As Byte, offset As Integer, length As Integer)
+    Private Sub WSメモリ読込(adr As Integer, buf() As Byte, offset As Integer, length As Integer)
 
         Dim tmp(length - 1) As Byte
 
@@ -144,7 +144,7 @@ Module Module1
 
     End Sub
 
-    Public Sub WSメモリ書込(adr As Integer, buf() As Byte, offset As Integer, length As Integer)
+    Private Sub WSメモリ書込(adr As Integer, buf() As Byte, offset As Integer, length As Integer)
 
         Dim ss() As Byte = メモリコマンド(&HD6, adr, length)
 
