@@ -337,7 +337,7 @@ Module Module1
     ''' <summary>{title (the product code), publisher code, game ID, type}</summary>
     Public Function WS_T_H_M() As Object()
 
-        Dim 発売元 As String = "不明"
+        Dim 発売元 As String = Nothing
         Dim タイトル As String = "不明"
         Dim 番号 As String = ヘッダ(8).ToString("X2")
         Dim カラー As Boolean = ヘッダ(7) <> 0
