@@ -1012,8 +1012,6 @@ Public Class Form1
 
             Dim stream As New System.IO.FileStream(filName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
 
-            ' An empty file gives an empty array, and the header check below needs at least 16
-            ' bytes.
             ReDim cpy_byte((CInt(stream.Length - 1)))         '配列の大きさを変更
 
             Dim bReader As New System.IO.BinaryReader(stream) 'データの読み込み
@@ -1034,7 +1032,7 @@ Public Class Form1
         Dim tmp3() As Object
 
         ' In a file image, the check uses the last 16 bytes of the whole file.
-        If ReadData(ReadData.Length - 16) = &HEA Then
+        If ReadData.Length >= 16 AndAlso ReadData(ReadData.Length - 16) = &HEA Then
 
             ReDim tmp(3)
 
