@@ -14,7 +14,7 @@
 '   &HD4 I/Oポート読込         (1) ポート。1バイトを読み戻す
 '   &HD5 メモリブロック読込    (1)-(3) アドレス (4)-(6) 長さ（下位から）。長さ分を読み戻す
 '   &HD6 メモリブロック書込    (1)-(3) アドレス (4)-(6) 長さ。データは同じ転送の(8)以降
-'   &HDA バスタイミング設定    (6) (7) を受け取って保持する
+'   &HDA バスタイミング設定    (6) (7)。代用品のバスにタイミングはないので、受け取るだけ
 '
 ' カートリッジのメモリ空間（20ビット）:
 '   &H10000-&H1FFFF SRAM（ポート &HC1 のバンク）、&H20000-&H2FFFF ROM（&HC2）、&H30000-&H3FFFF ROM（&HC3）、
@@ -29,7 +29,6 @@ Public Module PIC32USB
     Private 起動済み As Boolean
     Private ポート方向 As Byte
     Private ポート出力 As Byte
-    Private バスタイミング(1) As Byte
     Private 応答() As Byte
     Private ROM() As Byte
     Private セーブ() As Byte
@@ -88,8 +87,6 @@ Public Module PIC32USB
                 Next
                 If 末尾 >= 0 Then セーブ保存(先頭, 末尾 - 先頭 + 1)
             Case &HDA
-                バスタイミング(0) = buf(6)
-                バスタイミング(1) = buf(7)
             Case Else
                 Return 1
         End Select
