@@ -75,6 +75,7 @@ Public Class 起動試験
                 Assert.False(first.HasExited)
             End Using
             first.Kill()
+            first.WaitForExit()
         End Using
     End Sub
 
