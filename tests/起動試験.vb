@@ -57,26 +57,34 @@ Public Class 起動試験
         File.Copy("/usr/bin/mono-sgen", runtime)
         Process.Start("chmod", "+x " & runtime).WaitForExit()
         Dim exe As String = New Uri(GetType(Form1).Assembly.CodeBase).LocalPath
-        ' xdotool's own --name search misses Japanese names, so each window's name is read here
-        Dim answer As String = 作業ファイル("answer.sh")
-        File.WriteAllText(answer, "for w in $(xdotool search --onlyvisible --name .); do xdotool getwindowname $w | grep -qx ＲＡＭツール && xdotool key --window $w Return && exit 0; done; exit 1")
+        ' The test's own window bears the same name as the first start's
+        F.Hide()
+        Application.DoEvents()
         Using first As Process = Process.Start(runtime, """" & exe & """")
-            Threading.Thread.Sleep(4000)
+            ' The first start shows its window only once it is past its check
+            Assert.True(窓を待つ(first, F.Text, ""), "no first window")
             Using second As Process = Process.Start(runtime, """" & exe & """")
-                Dim answered As Boolean = False
-                For i As Integer = 1 To 40
-                    Threading.Thread.Sleep(500)
-                    Dim search As Process = Process.Start("sh", answer)
-                    search.WaitForExit()
-                    If search.ExitCode = 0 Then answered = True : Exit For
-                Next
-                Assert.True(answered, "no 多重起動 message")
-                Assert.True(second.WaitForExit(20000))
+                Assert.True(窓を待つ(second, "ＲＡＭツール", "Return"), "no 多重起動 message, or it did not end the second start")
                 Assert.False(first.HasExited)
             End Using
             first.Kill()
             first.WaitForExit()
         End Using
     End Sub
+
+    ''' <summary>Waits up to a minute for a visible window of this name. With a key, sends it the key until the process ends.</summary>
+    Private Function 窓を待つ(p As Process, name As String, key As String) As Boolean
+        ' xdotool's own --name search misses Japanese names, so each window's name is read here
+        Dim script As String = 作業ファイル("window.sh")
+        File.WriteAllText(script, "for w in $(xdotool search --onlyvisible --name .); do if xdotool getwindowname $w | grep -qxF ""$1""; then [ -z ""$2"" ] || xdotool key --window $w ""$2""; exit 0; fi; done; exit 1")
+        For i As Integer = 1 To 120
+            Threading.Thread.Sleep(500)
+            Using search As Process = Process.Start("sh", String.Format("""{0}"" ""{1}"" ""{2}""", script, name, key))
+                search.WaitForExit()
+                If search.ExitCode = 0 AndAlso (key = "" OrElse p.WaitForExit(2000)) Then Return True
+            End Using
+        Next
+        Return False
+    End Function
 
 End Class
