@@ -34,7 +34,7 @@ Partial Class Form1
         Me.MenuStrip1 = New System.Windows.Forms.MenuStrip()
         Me.保存設定ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.PIC32接続_Menu = New System.Windows.Forms.ToolStripMenuItem()
-        Me.PI32切断_Menu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.PIC32切断_Menu = New System.Windows.Forms.ToolStripMenuItem()
         Me.ファイルToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ROM情報ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.吸い出しToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -126,7 +126,7 @@ Partial Class Form1
         'MenuStrip1
         '
         Me.MenuStrip1.Font = New System.Drawing.Font("Yu Gothic UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.保存設定ToolStripMenuItem, Me.PIC32接続_Menu, Me.PI32切断_Menu, Me.ファイルToolStripMenuItem})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.保存設定ToolStripMenuItem, Me.PIC32接続_Menu, Me.PIC32切断_Menu, Me.ファイルToolStripMenuItem})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New System.Drawing.Size(509, 24)
@@ -146,13 +146,13 @@ Partial Class Form1
         Me.PIC32接続_Menu.Size = New System.Drawing.Size(72, 20)
         Me.PIC32接続_Menu.Text = "PIC32接続"
         '
-        'PI32切断_Menu
+        'PIC32切断_Menu
         '
-        Me.PI32切断_Menu.Enabled = False
-        Me.PI32切断_Menu.Font = New System.Drawing.Font("Yu Gothic UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.PI32切断_Menu.Name = "PI32切断_Menu"
-        Me.PI32切断_Menu.Size = New System.Drawing.Size(72, 20)
-        Me.PI32切断_Menu.Text = "PIC32切断"
+        Me.PIC32切断_Menu.Enabled = False
+        Me.PIC32切断_Menu.Font = New System.Drawing.Font("Yu Gothic UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.PIC32切断_Menu.Name = "PIC32切断_Menu"
+        Me.PIC32切断_Menu.Size = New System.Drawing.Size(72, 20)
+        Me.PIC32切断_Menu.Text = "PIC32切断"
         '
         'ファイルToolStripMenuItem
         '
@@ -514,7 +514,7 @@ Partial Class Form1
     Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
     Friend WithEvents 保存設定ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PIC32接続_Menu As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents PI32切断_Menu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PIC32切断_Menu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents GroupBox_ROM情報 As System.Windows.Forms.GroupBox
     Friend WithEvents WS_RAM_SIZE As System.Windows.Forms.Label
     Friend WithEvents WS_ROM_SIZE As System.Windows.Forms.Label

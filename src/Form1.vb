@@ -119,7 +119,7 @@ Public Class Form1
                 オープンＳＷ = 1
 
                 PIC32接続_Menu.Enabled = False
-                PI32切断_Menu.Enabled = True
+                PIC32切断_Menu.Enabled = True
 
                 GroupBox_ROM情報.Enabled = True
 
@@ -152,7 +152,7 @@ Public Class Form1
     ''' Disconnect only resets the UI when DLL_USB_CLOSE returns 0. On failure, the flag and menus
     ''' stay as they were.
     ''' </summary>
-    Private Sub PI32切断ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PI32切断_Menu.Click
+    Private Sub PIC32切断ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PIC32切断_Menu.Click
 
         If オープンＳＷ = 0 Then
 
@@ -168,7 +168,7 @@ Public Class Form1
                 オープンＳＷ = 0
 
                 PIC32接続_Menu.Enabled = True
-                PI32切断_Menu.Enabled = False
+                PIC32切断_Menu.Enabled = False
 
                 クリア()
 
@@ -482,7 +482,7 @@ Public Class Form1
 
         保存設定ToolStripMenuItem.Enabled = False
 
-        PI32切断_Menu.Enabled = False
+        PIC32切断_Menu.Enabled = False
 
         プログレスバー設定1(0, cnt2 - 1)
 
@@ -573,7 +573,7 @@ Public Class Form1
 
         保存設定ToolStripMenuItem.Enabled = True
 
-        PI32切断_Menu.Enabled = True
+        PIC32切断_Menu.Enabled = True
 
         ポート出力L()
 
@@ -644,7 +644,7 @@ Public Class Form1
 
         保存設定ToolStripMenuItem.Enabled = False
 
-        PI32切断_Menu.Enabled = False
+        PIC32切断_Menu.Enabled = False
 
         プログレスバー設定1(0, cnt2 * 2 - 1)
 
@@ -773,7 +773,7 @@ Public Class Form1
 
         保存設定ToolStripMenuItem.Enabled = True
 
-        PI32切断_Menu.Enabled = True
+        PIC32切断_Menu.Enabled = True
 
         ポート出力L()
 
@@ -842,7 +842,7 @@ Public Class Form1
 
         保存設定ToolStripMenuItem.Enabled = False
 
-        PI32切断_Menu.Enabled = False
+        PIC32切断_Menu.Enabled = False
 
         ' When no file is opened, every control disabled above is restored before returning.
         If ファイルを開く("savファイル|*.sav") = False Then
@@ -856,7 +856,7 @@ Public Class Form1
 
             保存設定ToolStripMenuItem.Enabled = True
 
-            PI32切断_Menu.Enabled = True
+            PIC32切断_Menu.Enabled = True
 
             Return
 
@@ -979,7 +979,7 @@ Public Class Form1
 
         保存設定ToolStripMenuItem.Enabled = True
 
-        PI32切断_Menu.Enabled = True
+        PIC32切断_Menu.Enabled = True
 
         ポート出力L()
 

@@ -86,7 +86,7 @@ Public Class RAM試験
         ファイルで答える(Nothing)
         F.Button_RAM書込.PerformClick()
         Assert.Equal(save, File.ReadAllBytes(savePath))
-        Assert.True(F.Button_RAM書込.Enabled And F.Button_RAM読込.Enabled And F.GroupBox_ROM.Enabled And F.PI32切断_Menu.Enabled)
+        Assert.True(F.Button_RAM書込.Enabled And F.Button_RAM読込.Enabled And F.GroupBox_ROM.Enabled And F.PIC32切断_Menu.Enabled)
     End Sub
 
     ''' <summary>

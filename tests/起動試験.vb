@@ -25,15 +25,15 @@ Public Class 起動試験
     Public Sub 接続すると装置が使え切断すると画面が戻る()
         F.PIC32接続_Menu.PerformClick()
         Assert.Equal({"ＰＩＣ３２ＵＳＢ装置使用出来ます", "", "スイッチをONにしてください", ""}, ログ())
-        Assert.True(F.GroupBox_ROM情報.Enabled And F.PI32切断_Menu.Enabled)
+        Assert.True(F.GroupBox_ROM情報.Enabled And F.PIC32切断_Menu.Enabled)
         Assert.False(F.PIC32接続_Menu.Enabled)
 
         差し込む(ROMイメージ(&H20000, &H1, 0, 1, 0, 0))
         F.Button_ROM情報取得.PerformClick()
-        F.PI32切断_Menu.PerformClick()
+        F.PIC32切断_Menu.PerformClick()
         Assert.Equal(0, オープンＳＷ)
         Assert.Equal("----", F.WS_TITLE.Text)
-        Assert.False(F.GroupBox_ROM情報.Enabled Or F.GroupBox_ROM.Enabled Or F.GroupBox_RAM.Enabled Or F.PI32切断_Menu.Enabled)
+        Assert.False(F.GroupBox_ROM情報.Enabled Or F.GroupBox_ROM.Enabled Or F.GroupBox_RAM.Enabled Or F.PIC32切断_Menu.Enabled)
         Assert.Contains("ＰＩＣ３２ＵＳＢ装置使用を終了しました。", ログ())
     End Sub
 
