@@ -882,7 +882,7 @@ Public Class Form1
         ' into ReadData.
         If SRAM_TYPE = 1 Then 'SRAM
 
-            SRAM_WHITE_256BYTE(WriteData, cnt2)
+            SRAM_WRITE_256BYTE(WriteData, cnt2)
             LIST_MSG("RAM：書込確認中")
             My.Application.DoEvents()
 
@@ -924,7 +924,7 @@ Public Class Form1
 
             End If
 
-            EEP_WHITE(WriteData, cnt2, EEP_WR_CYCLE)
+            EEP_WRITE(WriteData, cnt2, EEP_WR_CYCLE)
             LIST_MSG("RAM：書込確認中")
             My.Application.DoEvents()
 

@@ -235,7 +235,7 @@ Module Module1
     End Sub
 
     ''' <summary>The SRAM written 256 bytes a command, one 64 KB window after another.</summary>
-    Public Sub SRAM_WHITE_256BYTE(data() As Byte, size As Integer)
+    Public Sub SRAM_WRITE_256BYTE(data() As Byte, size As Integer)
 
         書込中SW = 1
 
@@ -306,7 +306,7 @@ Module Module1
     End Sub
 
     ''' <summary>The EEPROM written word by word, waiting cycle ms for each word's write.</summary>
-    Public Sub EEP_WHITE(data() As Byte, size As Integer, cycle As Integer)
+    Public Sub EEP_WRITE(data() As Byte, size As Integer, cycle As Integer)
 
         書込中SW = 1
 
