@@ -537,15 +537,15 @@ Public Class Form1
 
         End If
 
-        Dim tyep As String
+        Dim filter As String
 
         If RadioButton_拡張子WS.Checked = True Then
 
-            tyep = "WSファイル|*.ws"
+            filter = "WSファイル|*.ws"
 
         Else
 
-            tyep = "WSCファイル|*.wsc"
+            filter = "WSCファイル|*.wsc"
 
         End If
 
@@ -561,7 +561,7 @@ Public Class Form1
 
         If MsgResult = vbYes Then
 
-            ファイル保存(ReadData, fname, tyep)
+            ファイル保存(ReadData, fname, filter)
 
         End If
 
@@ -716,19 +716,18 @@ Public Class Form1
         ' Shows the CRC of the second read, which is also the data that gets saved.
         Label_CRC_読込.Text = CRC_NUM2
 
-        Dim hantei As Boolean
+        Dim CRC不一致 As Boolean
 
         If CRC_NUM1 = CRC_NUM2 Then
 
             LIST_MSG("RAM：読込状況 [読込OK 1回目と2回目のCRC32一致]")
-            ' hantei True means the two reads disagreed.
-            hantei = False
+            CRC不一致 = False
 
         Else
 
             LIST_MSG("RAM：読込状況 [読込NG 1回目と2回目のCRC32不一致]")
             LIST_COLOR(Color.Red)
-            hantei = True
+            CRC不一致 = True
 
         End If
 
@@ -742,7 +741,7 @@ Public Class Form1
 
             Dim MsgResult As Integer = vbYes
 
-            If hantei = True Then
+            If CRC不一致 = True Then
 
                 MsgResult = MsgBox("CRC32不一致です。" & vbCrLf & _
                                    "保存しますか？", MsgBoxStyle.YesNo + MsgBoxStyle.Exclamation, "CRC32不一致")
