@@ -322,8 +322,6 @@ Public Class Form1
         ' as failed. ReadData therefore needs at least 16 bytes.
         If ReadData(ReadData.Length - 16) = &HEA Then
 
-            ReDim tmp(3)
-
             tmp = WS_T_H_M()
 
             WS_TITLE.Text = tmp(0)
@@ -340,15 +338,11 @@ Public Class Form1
 
             End If
 
-            ReDim tmp2(1)
-
             tmp2 = WS_ROMサイズ()
 
             WS_ROM_SIZE.Text = tmp2(0)
 
             ComboBox_ROM_SIZE.SelectedIndex = tmp2(1)
-
-            ReDim tmp3(1)
 
             tmp3 = WS_RAMサイズ()
 
@@ -507,8 +501,6 @@ Public Class Form1
         WS_READ_ROM(cnt2, 0, True)
 
         プログレスバー設定3()
-
-        ReDim tmp(2)
 
         tmp = WS_サム判定()
 
@@ -1011,7 +1003,7 @@ Public Class Form1
 
             Dim stream As New System.IO.FileStream(filName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
 
-            ReDim cpy_byte((CInt(stream.Length - 1)))         '配列の大きさを変更
+            ReDim cpy_byte(CInt(stream.Length - 1))           '配列の大きさを変更
 
             Dim bReader As New System.IO.BinaryReader(stream) 'データの読み込み
 
@@ -1020,7 +1012,7 @@ Public Class Form1
             bReader.Close()                                 'カレントのbReaderを閉じる
             stream.Close()                                  'カレントのストリームを閉じる
 
-            ReadData = cpy_byte.Clone
+            ReadData = cpy_byte
         Else
             Return
 
@@ -1032,8 +1024,6 @@ Public Class Form1
 
         ' In a file image, the check uses the last 16 bytes of the whole file.
         If ReadData.Length >= 16 AndAlso ReadData(ReadData.Length - 16) = &HEA Then
-
-            ReDim tmp(3)
 
             tmp = WS_T_H_M()
 
@@ -1051,15 +1041,11 @@ Public Class Form1
 
             End If
 
-            ReDim tmp2(1)
-
             tmp2 = WS_ROMサイズ()
 
             WS_ROM_SIZE.Text = tmp2(0)
 
             ComboBox_ROM_SIZE.SelectedIndex = tmp2(1)
-
-            ReDim tmp3(1)
 
             tmp3 = WS_RAMサイズ()
 
@@ -1089,8 +1075,6 @@ Public Class Form1
                 LIST_MSG("")
 
                 Dim tmp4() As Object
-
-                ReDim tmp4(2)
 
                 tmp4 = WS_サム判定()
 
